@@ -1,0 +1,2 @@
+' Runs every test on one thread after the other: Windows Forms under Mono keeps its windows per thread.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
