@@ -151,7 +151,7 @@ Public Class OBJAccordion
             End If
         End While
 
-        m_code = m_code.Substring(0, m_code.Length - 1) 'Delete the last "vbcrlf"
+        m_code = m_code.Substring(0, m_code.Length - 2) 'Delete the last vbCrLf
         ' CalculateDraw parses again, so the object size is derived from the freshly loaded
         ' fields.
         parseCode()
@@ -349,10 +349,10 @@ Public Class OBJAccordion
         m_kernel.GetCurrentHTMLName(htmlfilename)
         fileinfo = New System.IO.FileInfo(htmlfilename)
 
-        Directory.CreateDirectory(fileinfo.DirectoryName & "\images")
+        Directory.CreateDirectory(Path.Combine(fileinfo.DirectoryName, "images"))
 
-        ExportCreateFilename = fileinfo.DirectoryName & "\images\" & fileinfo.Name.Substring(0, fileinfo.Name.Length - fileinfo.Extension.Length) & _
-                                 "_" & m_objectwrp.objectname & suffix & ".png"
+        ExportCreateFilename = Path.Combine(fileinfo.DirectoryName, "images", fileinfo.Name.Substring(0, fileinfo.Name.Length - fileinfo.Extension.Length) & _
+                                 "_" & m_objectwrp.objectname & suffix & ".png")
     End Function
 
     Public Function Export2DImageToFile(ByVal action As String, ByVal suffix As String) As String
