@@ -21,8 +21,10 @@ Public Class LMUploader
             .chkPASV.Checked = (project.FTPpasv <> 0)
             .txtPort.Text = project.FTPport.ToString
             .txtRemoteDir.Text = project.FTPremotedir
-            ' One Try covers both pickers, so a date that fails to set also skips the time.
+            ' One Try covers both pickers, so a date that fails to set also skips the time. An empty
+            ' date (no upload yet) would set them to now, so it too leaves their early default.
             Try
+                If project.FTPdate = "" Then Exit Try
                 .dtDate.Text = project.FTPdate
                 .dtTime.Text = project.FTPtime
             Catch
