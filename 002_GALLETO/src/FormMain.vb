@@ -242,9 +242,9 @@ Public Class FormMain
         pnlSettings.Visible = Not show
     End Sub
 
-    ' Closing the window during an upload is an abort.
+    ' Closing the window during an upload is an abort, unless one is already under way.
     Private Sub FormMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If m_transferring AndAlso Not AbortFtpOperation(True) Then
+        If m_transferring AndAlso Not m_aborted AndAlso Not AbortFtpOperation(True) Then
             e.Cancel = True
         End If
     End Sub
