@@ -155,6 +155,38 @@ Public Class AccordionTests
         Assert.Same(copy, Assert.IsType(Of AccordionPropertyClass)(copy.GetPropertyClass()).m_obj)
     End Sub
 
+    Private Function OpenTab(ByVal acc As OBJAccordion) As Object
+        Dim page As New TabPage
+        acc.ShowTabElement(page)
+        Return page.Controls(0)
+    End Function
+
+    <Fact>
+    Public Sub CopyFrom_ThenAnEditInTheCopysTab_LeavesTheFirstUnchanged()
+        OpenTab(m_acc).Controls("txtTitle").Text = "Only section" ' m_code is now empty
+        Dim saved As String = File.ReadAllText(SaveToFile(m_acc, "a.txt"))
+        Dim copy As OBJAccordion = NewAccordion("acc2")
+        copy.CopyFrom(m_acc)
+        Dim tab As Object = OpenTab(copy)
+        tab.Controls("butAdd").PerformClick()
+        tab.Controls("txtColor1").Text = "GlobalSelect"
+        Assert.Equal(saved, File.ReadAllText(SaveToFile(m_acc, "b.txt")))
+    End Sub
+
+    ' Save writes one title a line and the settings comma-separated.
+    <Fact>
+    Public Sub TabKeepsEmptyTitlesAndColourNamesWithACommaOutOfTheSavedObject()
+        Dim tab As Object = OpenTab(m_acc)
+        tab.Controls("txtTitle").Text = ""
+        tab.Controls("txtColor1").Text = "Global,Color1"
+        Dim loaded As OBJAccordion = NewAccordion("acc2")
+        Dim fio As New KernFileIO.KernFileIO(SaveToFile(m_acc, "acc.txt"), False)
+        Assert.True(loaded.Load(fio))
+        fio.Close()
+        Assert.Equal({"Section 1"}, loaded.m_titles.Cast(Of String))
+        Assert.Equal("GlobalColor1", loaded.m_accSettings(1))
+    End Sub
+
     <Fact>
     Public Sub CalculateDraw_WidensToTheWidestTitleAndNeverShrinks()
         Dim title As New String("W"c, 30)

@@ -573,14 +573,14 @@ Public Class OBJAccordion
     End Sub
 
     Public Overrides Sub CopyFrom(ByVal obj As KernelManageObject.CLMManageObject)
-        ' The ArrayLists and the settings array are assigned by reference, so both objects
-        ' share them until a parseCode call builds new ones.
+        ' The ArrayLists and the settings array are copied, so an edit to one object leaves
+        ' the other unchanged.
         Dim a As OBJAccordion = CType(obj, OBJAccordion)
 
         m_code = a.m_code
-        m_titles = a.m_titles
-        m_pages = a.m_pages
-        m_accSettings = a.m_accSettings
+        m_titles = New ArrayList(a.m_titles)
+        m_pages = New ArrayList(a.m_pages)
+        m_accSettings = CType(a.m_accSettings.Clone(), String())
         m_numBellows = a.m_numBellows
         m_height = a.m_height
         m_width = a.m_width

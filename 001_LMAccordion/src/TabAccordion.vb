@@ -49,8 +49,9 @@ Public Class TabAccordion
         m_filling = False
     End Sub
 
+    ' An empty title would save a blank line, which Load skips: the section keeps its last title.
     Private Sub txtTitle_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged
-        If m_filling Then Exit Sub
+        If m_filling Or txtTitle.Text = "" Then Exit Sub
         m_obj.m_titles(m_section) = txtTitle.Text
         m_filling = True
         lbSections.Items(m_section) = txtTitle.Text
@@ -94,8 +95,9 @@ Public Class TabAccordion
     End Sub
 
     ' Tag holds the settings index: 1-2 passive, 3-4 active, 5-6 hover colours (palette names).
+    ' The settings are saved comma-separated, so a name with a comma is not taken.
     Private Sub txtColor_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtColor1.TextChanged, txtColor2.TextChanged, txtColor3.TextChanged, txtColor4.TextChanged, txtColor5.TextChanged, txtColor6.TextChanged
-        If m_filling Then Exit Sub
+        If m_filling Or InStr(sender.Text, ",") > 0 Then Exit Sub
         m_obj.m_accSettings(CInt(sender.Tag)) = sender.Text
         Changed()
     End Sub
