@@ -271,4 +271,26 @@ Public Class GalletoTests
         Assert.Equal("index.html", File.ReadAllText(Served("g4/index.html")))
         Assert.InRange(Stored(project), before, Now)
     End Sub
+
+    <Fact>
+    Public Sub RetrySelected_LeavesTheDateSoTheNextUploadSendsTheOtherFiles()
+        MakeSite("sub/a.html", "sub/b.html")
+        Dim project As LMHypAppWRP9.CLMProject = NewProject("g5")
+        File.WriteAllText(Served("g5/sub"), "a file where the folder goes")
+        Dim other As String = Nothing
+        Upload(project, False, AddressOf StartUpload,
+               Function(main)
+                   Dim log As Form = VisibleLog()
+                   If log Is Nothing Then Return False
+                   Dim list As ListView = Find(Of ListView)(log, "lvwLog")
+                   other = list.Items(1).Text
+                   File.Delete(Served("g5/sub"))
+                   list.Items(0).Selected = True
+                   Return Click(Find(Of Button)(log, "butRetrySelected"))
+               End Function, AddressOf Completed, AddressOf CloseDialog)
+        Assert.False(File.Exists(Served("g5/" & other)))
+        Assert.Equal(New Date(2000, 1, 1), Stored(project))
+        Upload(project, False, AddressOf StartUpload, AddressOf Completed, AddressOf CloseDialog)
+        Assert.Equal(other, File.ReadAllText(Served("g5/" & other)))
+    End Sub
 End Class

@@ -43,6 +43,7 @@ Public Class FormMain
         Dim entries As New Collection
         Dim log As FormTransferLog
         Dim failed As Integer
+        Dim leftOut As Integer
 
         ' Folders first (a folder's parent comes before it), then the files.
         For Each name As String In IO.Directory.GetDirectories(txtLocalDir.Text, "*", IO.SearchOption.AllDirectories)
@@ -67,13 +68,15 @@ Public Class FormMain
             ' The log's buttons hide it, which under Mono leaves this window disabled.
             Me.Enabled = True
             entries = log.RetriesCollection
+            ' Files left out of a retry keep the old date and time, so the next upload sends them.
+            If entries IsNot Nothing Then leftOut += failed - entries.Count
             log.Dispose()
         Loop Until entries Is Nothing
         m_transferring = False
         If m_aborted Then Exit Sub
 
-        ' Only an upload that ends with nothing failed is the one the next upload starts from.
-        If failed = 0 Then
+        ' Only an upload that ends with every failed file sent is the one the next upload starts from.
+        If failed + leftOut = 0 Then
             dtDate.Value = started
             dtTime.Value = started
         End If
