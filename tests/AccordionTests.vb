@@ -64,9 +64,7 @@ Public Class AccordionTests
     <Fact>
     Public Sub TabEdit_SurvivesParseCodeAndReachesSave()
         SaveToFile(m_acc, "first.txt") ' m_code now holds the fields as they were
-        Dim page As New TabPage
-        m_acc.ShowTabElement(page)
-        Dim tab As Object = page.Controls(0) ' its controls are found by name
+        Dim tab As Object = OpenTab(m_acc) ' its controls are found by name
         tab.Controls("butAdd").PerformClick()
         tab.Controls("butAdd").PerformClick()
         tab.Controls("butRemove").PerformClick() ' removes section 3, section 2 is selected
