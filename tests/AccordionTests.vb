@@ -83,6 +83,7 @@ Public Class AccordionTests
     <Fact>
     Public Sub SaveThenLoad_KeepsThreeSections()
         ThreeSections()
+        m_acc.m_titles(1) = "" ' an empty title keeps its line
         Dim file As String = SaveToFile(m_acc, "acc.txt")
         Assert.Equal({".\home.pag", ".\news.pag", ".\contact.pag"}, System.IO.File.ReadAllLines(file).Skip(5).Take(3))
 

@@ -138,17 +138,15 @@ Public Class OBJAccordion
         End If
         While True
             fio.LoadStringW(Str)
-            ' Blank lines are skipped, so an empty title is not kept and every later index in
-            ' parseCode moves up by one.
-            If Str <> "" Then
-                If Str = "[/HTMLCODE]" Then Exit While
-                ' Only lines that look like a relative page file are converted; titles and
-                ' numbers pass through unchanged.
-                If Str.Contains(".\") And Str.ToLower.Contains(".pag") Then
-                    Str = m_kernel.FileToAbsolutePath(Str)
-                End If
-                m_code += Str & vbCrLf
+            ' Blank lines are kept too, so an empty title keeps its place and parseCode finds
+            ' every later field at its index.
+            If Str = "[/HTMLCODE]" Then Exit While
+            ' Only lines that look like a relative page file are converted; titles and
+            ' numbers pass through unchanged.
+            If Str.Contains(".\") And Str.ToLower.Contains(".pag") Then
+                Str = m_kernel.FileToAbsolutePath(Str)
             End If
+            m_code += Str & vbCrLf
         End While
 
         m_code = m_code.Substring(0, m_code.Length - 2) 'Delete the last vbCrLf
@@ -175,6 +173,7 @@ Public Class OBJAccordion
             Dim titleWidth As Integer = TextRenderer.MeasureText(CStr(m_titles(n_titles)), f).Width
             If titleWidth > width Then width = titleWidth
         Next
+        f.Dispose()
 
         ' Widens the object to fit the widest title plus 30 px, which covers the 25 px text
         ' indent Draw uses. It never shrinks a width that is already larger.
@@ -233,33 +232,37 @@ Public Class OBJAccordion
         Next
 
         xoffset = 0
-        gp = New System.Drawing.Drawing2D.GraphicsPath
+        gp.Reset()
         For i As Integer = 1 To m_numBellows - 1
             AddRoundRect(gp, Fix(xi + 1), Fix(yi + xoffset + 1), Fix(wi - 3), Fix(nh), Fix(round))
             graf.FillPath(CType(unselectBrush, Brush), gp)
             xoffset += nh + 1
         Next
 
-        gp = New System.Drawing.Drawing2D.GraphicsPath
+        gp.Reset()
         AddRoundRect(gp, Fix(xi), Fix(yi + xoffset), Fix(wi - 2), Fix(nh + 2), Fix(round))
         graf.DrawPath(pen, gp)
 
-        gp = New System.Drawing.Drawing2D.GraphicsPath
+        gp.Reset()
         AddRoundRect(gp, Fix(xi + 1), Fix(yi + xoffset + 1), Fix(wi - 3), Fix(nh), Fix(round))
         graf.FillPath(CType(selectBrush, Brush), gp)
         xoffset += nh + 1
 
-        gp = New System.Drawing.Drawing2D.GraphicsPath
+        gp.Reset()
         AddRoundRect(gp, Fix(xi), Fix(yi + xoffset), Fix(wi - 2), Fix(m_height + 2), Fix(round))
         graf.DrawPath(pen, gp)
 
-        gp = New System.Drawing.Drawing2D.GraphicsPath
+        gp.Reset()
         xoffset = CInt(nh / 4 + 1)
         For i As Integer = 0 To m_numBellows - 1
             TextRenderer.DrawText(graf, CStr(m_titles(i)), f, New Point(25 + xi, xoffset + yi), m_clf.col)
             xoffset += nh + 1
         Next
         gp.Dispose()
+        f.Dispose()
+        pen.Dispose()
+        CType(selectBrush, Brush).Dispose()
+        CType(unselectBrush, Brush).Dispose()
     End Sub
 
     Public Function ExportDrawToFile(ByVal backtrans As Boolean, ByVal action As String, ByVal addon As String) As String
@@ -334,6 +337,9 @@ Public Class OBJAccordion
         End If
 
         img.Save(filename, System.Drawing.Imaging.ImageFormat.Png)
+        If selectBrush IsNot Nothing Then selectBrush.Dispose()
+        g.Dispose()
+        img.Dispose()
         ExportDrawToFile = filename
     End Function
 
@@ -366,7 +372,7 @@ Public Class OBJAccordion
         m_kernel.FindColorInPalette(action, alpha, r, g, b, a, -1)
         col = CInt(alpha * 255)
         backtrans = False
-        If alpha < 255 Then backtrans = True
+        If col < 255 Then backtrans = True
         filename = ExportDrawToFile(backtrans, action, suffix)
         Export2DImageToFile = filename
     End Function

@@ -49,7 +49,7 @@ Public Class TabAccordion
         m_filling = False
     End Sub
 
-    ' An empty title would save a blank line, which Load skips: the section keeps its last title.
+    ' While the box is empty the section keeps its last title, so no section is saved without one.
     Private Sub txtTitle_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTitle.TextChanged
         If m_filling Or txtTitle.Text = "" Then Exit Sub
         m_obj.m_titles(m_section) = txtTitle.Text
