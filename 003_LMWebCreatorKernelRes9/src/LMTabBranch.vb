@@ -91,10 +91,10 @@ Public Class LMTabBranch
         ' defaults, and the defaults also blank the window-name box.
         If OpensInNewWindow() = True Then
             chkDimension.Checked = m_branch.BrowserSetDefaultWH
-            If chkDimension.Checked = True Then
-                txtWidth.Text = m_branch.BrowserW
-                txtHeight.Text = m_branch.BrowserH
-            End If
+            ' The size boxes show this branch's size even while unticked, so ticking the box
+            ' never writes the previous branch's size into this one.
+            txtWidth.Text = m_branch.BrowserW
+            txtHeight.Text = m_branch.BrowserH
             chkResizable.Checked = m_branch.BrowserResizeEnable
             chkMenuBar.Checked = m_branch.BrowserMenuBar
             chkToolBar.Checked = m_branch.BrowserToolBar
@@ -310,6 +310,7 @@ Public Class LMTabBranch
 
             ManageControlStates()
         End If
+        lFormChooser.Dispose()
 
     End Sub
 
@@ -369,6 +370,7 @@ Public Class LMTabBranch
 
             ManageControlStates()
         End If
+        lChooser.Dispose()
 
     End Sub
 
