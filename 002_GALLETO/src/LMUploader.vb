@@ -56,6 +56,7 @@ Public Class LMUploader
             Catch
             End Try
         End With
+        frmMain.Dispose()
 
         ' Save the project to ensure that all properties including new ftp ones are saved.
         project.Save()

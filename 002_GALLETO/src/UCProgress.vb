@@ -107,7 +107,10 @@ Public Class UCProgress
         ' Set the text trimming style to path ellipsis.
         stringFormat.Trimming = StringTrimming.EllipsisPath
 
-        e.Graphics.DrawString(Me.lblFilename.Text, Me.lblFilename.Font, New System.Drawing.SolidBrush(Me.lblFilename.ForeColor), New RectangleF(Me.lblFilename.Left, Me.lblFilename.Top, Me.lblFilename.Width, Me.lblFilename.Height), stringFormat)
+        Using brush As New System.Drawing.SolidBrush(Me.lblFilename.ForeColor)
+            e.Graphics.DrawString(Me.lblFilename.Text, Me.lblFilename.Font, brush, New RectangleF(Me.lblFilename.Left, Me.lblFilename.Top, Me.lblFilename.Width, Me.lblFilename.Height), stringFormat)
+        End Using
+        stringFormat.Dispose()
     End Sub
 
 End Class
