@@ -1,4 +1,4 @@
-' LMTabBranch (003_LMWebCreatorKernelRes9) on a shown form, with the stand-in kernel and branch.
+' LMTabBranch (LMWebCreatorKernelRes9) on a shown form, with the stand-in kernel and branch.
 ' Its dialogs (InputBox, MsgBox, the choosers, the file dialog) are answered from a timer.
 Public Class BranchTests
     Implements IDisposable
