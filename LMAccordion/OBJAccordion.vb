@@ -99,7 +99,7 @@ Public Class OBJAccordion
         Dim Str As String
 
         fio.WriteString("[HTMLCODE]")
-        ' Section heading 1
+        ' Number of sections, then one title per line
         m_code = m_numBellows & vbCrLf
         For iBell As Integer = 0 To m_numBellows - 1 Step 1
             m_code += m_titles(iBell) & vbCrLf
@@ -110,13 +110,13 @@ Public Class OBJAccordion
             ' back into absolute paths.
             m_code += m_kernel.FileToRelatifPath(Str) & vbCrLf
         Next
-        ' Section height 1
+        ' Body height
         m_code += m_height & vbCrLf
-        ' Section width 1
+        ' Width
         m_code += m_width & vbCrLf
         'font color
         m_code += m_clf.fontcolorStr & vbCrLf
-        ' Section accSettings
+        ' Settings, comma-separated
         For i As Integer = 0 To m_accSettings.Length - 1 Step 1
             If i = m_accSettings.Length - 1 Then
                 m_code += m_accSettings(i)
@@ -203,30 +203,28 @@ Public Class OBJAccordion
         gp = New System.Drawing.Drawing2D.GraphicsPath
         Dim round As Integer = 3
         Dim pen As Pen = New Pen(Color.Gray)
-        Dim pen_width As Integer = 5
 
-        ialpha = CInt(alpha * 255)
         m_kernel.FindColorInPalette(m_accSettings(3), alpha, r, g1, b, a, -1)
         ialpha = CInt(alpha * 255)
-        fillcol = Color.FromArgb(ialpha, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+        fillcol = Color.FromArgb(ialpha, r, g1, b)
         m_kernel.FindColorInPalette(m_accSettings(4), alpha, r, g1, b, a, -1)
         ialpha = CInt(alpha * 255)
-        fillcol2 = Color.FromArgb(ialpha, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
-        Dim selectBrush As Object = GetBrush(CInt(m_accSettings(8)), fillcol, fillcol2, 0, 0, m_width, nh)
+        fillcol2 = Color.FromArgb(ialpha, r, g1, b)
+        Dim selectBrush As Brush = GetBrush(CInt(m_accSettings(8)), fillcol, fillcol2, 0, 0, m_width, nh)
 
         m_kernel.FindColorInPalette(m_accSettings(1), alpha, r, g1, b, a, -1)
         ialpha = CInt(alpha * 255)
-        fillcol = Color.FromArgb(ialpha, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+        fillcol = Color.FromArgb(ialpha, r, g1, b)
         m_kernel.FindColorInPalette(m_accSettings(2), alpha, r, g1, b, a, -1)
         ialpha = CInt(alpha * 255)
-        fillcol2 = Color.FromArgb(ialpha, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
-        Dim unselectBrush As Object = GetBrush(CInt(m_accSettings(7)), fillcol, fillcol2, 0, 0, m_width, nh)
+        fillcol2 = Color.FromArgb(ialpha, r, g1, b)
+        Dim unselectBrush As Brush = GetBrush(CInt(m_accSettings(7)), fillcol, fillcol2, 0, 0, m_width, nh)
 
         ' Every section but the last is drawn as a closed header. The last one below them is
         ' drawn selected, with the body frame under it, so the preview always shows the last
         ' section open.
         For i As Integer = 1 To m_numBellows - 1
-            AddRoundRect(gp, Fix(xi), Fix(yi + xoffset), Fix(wi - 2), Fix(nh + 2), Fix(round))
+            AddRoundRect(gp, xi, yi + xoffset, wi - 2, nh + 2, round)
             graf.DrawPath(pen, gp)
             xoffset += nh + 1
         Next
@@ -234,22 +232,22 @@ Public Class OBJAccordion
         xoffset = 0
         gp.Reset()
         For i As Integer = 1 To m_numBellows - 1
-            AddRoundRect(gp, Fix(xi + 1), Fix(yi + xoffset + 1), Fix(wi - 3), Fix(nh), Fix(round))
-            graf.FillPath(CType(unselectBrush, Brush), gp)
+            AddRoundRect(gp, xi + 1, yi + xoffset + 1, wi - 3, nh, round)
+            graf.FillPath(unselectBrush, gp)
             xoffset += nh + 1
         Next
 
         gp.Reset()
-        AddRoundRect(gp, Fix(xi), Fix(yi + xoffset), Fix(wi - 2), Fix(nh + 2), Fix(round))
+        AddRoundRect(gp, xi, yi + xoffset, wi - 2, nh + 2, round)
         graf.DrawPath(pen, gp)
 
         gp.Reset()
-        AddRoundRect(gp, Fix(xi + 1), Fix(yi + xoffset + 1), Fix(wi - 3), Fix(nh), Fix(round))
-        graf.FillPath(CType(selectBrush, Brush), gp)
+        AddRoundRect(gp, xi + 1, yi + xoffset + 1, wi - 3, nh, round)
+        graf.FillPath(selectBrush, gp)
         xoffset += nh + 1
 
         gp.Reset()
-        AddRoundRect(gp, Fix(xi), Fix(yi + xoffset), Fix(wi - 2), Fix(m_height + 2), Fix(round))
+        AddRoundRect(gp, xi, yi + xoffset, wi - 2, m_height + 2, round)
         graf.DrawPath(pen, gp)
 
         gp.Reset()
@@ -261,8 +259,8 @@ Public Class OBJAccordion
         gp.Dispose()
         f.Dispose()
         pen.Dispose()
-        CType(selectBrush, Brush).Dispose()
-        CType(unselectBrush, Brush).Dispose()
+        selectBrush.Dispose()
+        unselectBrush.Dispose()
     End Sub
 
     Public Function ExportDrawToFile(ByVal backtrans As Boolean, ByVal action As String, ByVal addon As String) As String
@@ -271,22 +269,14 @@ Public Class OBJAccordion
         Dim filename As String
         Dim alpha As Double
         Dim r As Integer, g1 As Integer, b As Integer
-        Dim backcol As Color = New Color
-        Dim crtextcol As Color = New Color
-        Dim w As Integer
         Dim g As Graphics
-        Dim h As Integer
         Dim a As Integer
         Dim nh As Integer
-        Dim textcol As Color
         Dim fillcol As Color
         Dim fillcol2 As Color
         Dim i As Integer
-        Dim ialpha As Integer
         Dim selectBrush As Brush
 
-        w = m_objectwrp.w
-        h = m_objectwrp.h
         nh = CInt((m_tSize + 1) * 3)
 
         ' Only one header strip is rendered, and the CSS repeats it horizontally. The height
@@ -297,39 +287,38 @@ Public Class OBJAccordion
 
         g = Graphics.FromImage(img)
         m_kernel.FindColorInPalette(action, alpha, r, g1, b, a, -1)
-        i = CInt(alpha * 255)
 
         If addon = "hover" Then
             m_kernel.FindColorInPalette(m_accSettings(5), alpha, r, g1, b, a, -1)
             i = CInt(alpha * 255)
-            fillcol = Color.FromArgb(i, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+            fillcol = Color.FromArgb(i, r, g1, b)
             m_kernel.FindColorInPalette(m_accSettings(6), alpha, r, g1, b, a, -1)
             i = CInt(alpha * 255)
-            fillcol2 = Color.FromArgb(i, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+            fillcol2 = Color.FromArgb(i, r, g1, b)
             selectBrush = GetBrush(CInt(m_accSettings(9)), fillcol, fillcol2, 0, 0, m_width, nh + 5)
             ' The rectangle is taller than the bitmap, so the whole image is covered whatever
             ' nh is; the gradient itself spans nh + 5 px.
-            g.FillRectangle(selectBrush, Fix(0), Fix(0), Fix(m_width), Fix(400))
+            g.FillRectangle(selectBrush, 0, 0, m_width, 400)
         ElseIf addon = "active" Then
             m_kernel.FindColorInPalette(m_accSettings(3), alpha, r, g1, b, a, -1)
             i = CInt(alpha * 255)
-            fillcol = Color.FromArgb(i, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+            fillcol = Color.FromArgb(i, r, g1, b)
             m_kernel.FindColorInPalette(m_accSettings(4), alpha, r, g1, b, a, -1)
             i = CInt(alpha * 255)
-            fillcol2 = Color.FromArgb(i, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+            fillcol2 = Color.FromArgb(i, r, g1, b)
             selectBrush = GetBrush(CInt(m_accSettings(8)), fillcol, fillcol2, 0, 0, m_width, nh + 5)
-            g.FillRectangle(selectBrush, Fix(0), Fix(0), Fix(m_width), Fix(400))
+            g.FillRectangle(selectBrush, 0, 0, m_width, 400)
         ElseIf addon = "passive" Then
             m_kernel.FindColorInPalette(m_accSettings(1), alpha, r, g1, b, a, -1)
             i = CInt(alpha * 255)
-            fillcol = Color.FromArgb(i, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+            fillcol = Color.FromArgb(i, r, g1, b)
             m_kernel.FindColorInPalette(m_accSettings(2), alpha, r, g1, b, a, -1)
             i = CInt(alpha * 255)
-            fillcol2 = Color.FromArgb(i, CType(r, Integer), CType(g1, Integer), CType(b, Integer))
+            fillcol2 = Color.FromArgb(i, r, g1, b)
             selectBrush = GetBrush(CInt(m_accSettings(7)), fillcol, fillcol2, 0, 0, m_width, nh + 5)
             ' Any other addon leaves the new 32-bit ARGB bitmap unfilled, which is fully
             ' transparent.
-            g.FillRectangle(selectBrush, Fix(0), Fix(0), Fix(m_width), Fix(400))
+            g.FillRectangle(selectBrush, 0, 0, m_width, 400)
         End If
 
         If backtrans Then
@@ -363,7 +352,6 @@ Public Class OBJAccordion
 
     Public Function Export2DImageToFile(ByVal action As String, ByVal suffix As String) As String
         Dim alpha As Double
-        Dim str As String = ""
         Dim r As Integer, g As Integer, b As Integer, a As Integer
         Dim col As Integer
         Dim filename As String
@@ -419,20 +407,16 @@ Public Class OBJAccordion
                                                   ByVal w As Integer, _
                                                   ByVal h As Integer) As Boolean
         parseCode()
-        Dim alpha As Double
         Dim imgActive As String = "active"
         Dim weight As String
-        Dim bgGradientSelect As String
-        Dim visibility As Boolean = True
-        Dim col As Integer
+        Dim fontStyle As String
         Dim imgPassive As String = "passive"
         Dim imgHover As String = "hover"
         Dim italic As String = "font-style:italic;"
         Dim underline As String = "text-decoration:"
-        Dim filename As String
+        Dim fontFamily As String
 
         weight = "font-weight: " & m_clf.lfWeight & ";"
-        col = CInt(alpha * 255)
         Dim file As String
         Dim fontColor As String
 
@@ -451,8 +435,8 @@ Public Class OBJAccordion
         If m_clf.lfUnderline = 1 Then underline &= " underline"
         If m_clf.lfStrikeOut = 1 Then underline &= " line-through"
         ' A tilde in the stored face name is written as a space in the CSS.
-        filename = m_clf.lfFaceName.Replace("~", " ")
-        bgGradientSelect = italic & underline & ";" & weight
+        fontFamily = m_clf.lfFaceName.Replace("~", " ")
+        fontStyle = italic & underline & ";" & weight
 
         MyBase.ExportCSSObject(fio, strCSSObj, strCSSFrame, userid, zindex, visible, x, y, w, h)
         ' Add custom code
@@ -461,7 +445,7 @@ Public Class OBJAccordion
             ' These ids must match the ones ExportHTMLLayoutObjectPre gives the iframes and
             ' title links: userid, an underscore, then the 1-based section number.
             fio.WriteString("#bellow" & userid & "_" & (iBellow + 1).ToString & "{padding:0px; margin:0px; top:0px; border-radius:0px}")
-            fio.WriteString("#bellowTitle" & userid & "_" & (iBellow + 1).ToString & "{ font-family:'" & filename & "'; color:" & fontColor & ";" & bgGradientSelect & " font-size:" & m_tSize & _
+            fio.WriteString("#bellowTitle" & userid & "_" & (iBellow + 1).ToString & "{ font-family:'" & fontFamily & "'; color:" & fontColor & ";" & fontStyle & " font-size:" & m_tSize & _
                                     "pt;margin-left:-5px;paddin-left:-5px}")
         Next
 
@@ -484,9 +468,6 @@ Public Class OBJAccordion
                                                         ByVal alt As String, _
                                                         ByVal userid As String, ByRef tab As Integer) As Boolean
         Dim str As String = ""
-        Dim ext As String = ""
-        Dim font As Font
-        Dim a As Boolean
 
         parseCode()
 
@@ -509,7 +490,7 @@ Public Class OBJAccordion
 
         fio.WriteString("<div id='" & userid & "'>")
 
-        If CType(strFrameStart, String).Count > 0 Then
+        If strFrameStart.Length > 0 Then
             fio.WriteString(strFrameStart)
         End If
 
@@ -541,7 +522,7 @@ Public Class OBJAccordion
 
         fio.WriteString("</div>")
 
-        If CType(strFrameEnd, String).Count > 0 Then
+        If strFrameEnd.Length > 0 Then
             fio.WriteString(strFrameEnd)
         End If
         ExportHTMLLayoutObjectPre = True
