@@ -195,7 +195,7 @@ Public Class LMTabBranch
     Private Sub butURL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butURL.Click, lblUrl.Click
 
         Dim reponse As String, ls_Defval As String
-        Dim lstrTitlte, ls_Text As Object
+        Dim lsTitle, ls_Text As Object
 
         ls_Defval = ""
 
@@ -204,15 +204,13 @@ Public Class LMTabBranch
         End If
 
         ' Lecture du titre et du message
-        lstrTitlte = ResMan.GetString("RES_URLTITLE")
+        lsTitle = ResMan.GetString("RES_URLTITLE")
         ls_Text = ResMan.GetString("RES_URLTEXT")
 
-        reponse = InputBox(ls_Text, lstrTitlte, ls_Defval)
+        reponse = InputBox(ls_Text, lsTitle, ls_Defval)
 
         ' InputBox returns "" on Cancel, so cancelling leaves no undo entry.
         If reponse = "" Then Exit Sub
-
-        reponse = CStr(reponse)
 
         If reponse.ToUpper.StartsWith("WWW.") Then reponse = "http://" & reponse
 
@@ -257,7 +255,6 @@ Public Class LMTabBranch
 
         ResetBranch()
 
-        ls_response = CStr(ls_response)
         ' Always stored with a lower-case prefix. FillControls matches it without regard to case.
         txtLink.Text = "mailto:" & ls_response
         m_branch.LinkTo = txtLink.Text
@@ -556,8 +553,8 @@ Public Class LMTabBranch
     '=========================================================================================
     Private Sub txtDelay_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDelay.KeyUp
 
-        ' Key code 13 is Enter, which commits the value the same way as leaving the box.
-        If e.KeyCode = 13 Then
+        ' Enter commits the value the same way as leaving the box.
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             ' Enter press : like lostFocus
             txtDelay_LostFocus(Nothing, Nothing)
         End If
@@ -601,7 +598,7 @@ Public Class LMTabBranch
     '=========================================================================================
     Private Sub txtWidth_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtWidth.KeyUp
 
-        If e.KeyCode = 13 Then
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             ' Enter press : like lostFocus
             txtWidth_LostFocus(Nothing, Nothing)
         End If
@@ -650,7 +647,7 @@ Public Class LMTabBranch
     Private Sub txtHeight_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHeight.KeyUp
 
         ' Enter press : like lostFocus
-        If e.KeyCode = 13 Then
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             txtHeight_LostFocus(Nothing, Nothing)
         End If
 
@@ -696,7 +693,7 @@ Public Class LMTabBranch
 
     Private Sub txtTitle_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTitle.KeyUp
         ' Enter press : like lostFocus
-        If (e.KeyCode = 13) Then
+        If (e.KeyCode = System.Windows.Forms.Keys.Enter) Then
             txtTitle_LostFocus(Nothing, Nothing)
         End If
 
@@ -726,7 +723,7 @@ Public Class LMTabBranch
 
     Private Sub txtWindowName_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtWindowName.KeyUp
 
-        If e.KeyCode = 13 Then
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             ' Enter press : like lostFocus
             txtWindowName_LostFocus(Nothing, Nothing)
         End If
