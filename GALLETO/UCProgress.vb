@@ -43,12 +43,12 @@ Public Class UCProgress
             If (Value = True) Then
                 Me.lblFilename.ForeColor = Color.FromArgb(0, 100, 0)
                 Me.lblFilename.Font = New System.Drawing.Font(Control.DefaultFont, System.Drawing.FontStyle.Bold)
-                Me.lblFilename.Text = CType(ResMan.GetString("TransferComplete"), String)
+                Me.lblFilename.Text = ResMan.GetString("TransferComplete")
                 Me.butAbort.Visible = False
                 Me.ButClose.Visible = True
-                Me.lblCurrentSpeed.Text = CStr("0 " & ResMan.GetString("KBS"))
-                Me.lblAllTime.Text = CType("0 " & ResMan.GetString("Hours") & "  0 " & ResMan.GetString("Minutes") & "  0 " & ResMan.GetString("Seconds"), String)
-                Me.lblCurrentTime.Text = CType("0 " & ResMan.GetString("Hours") & "  0 " & ResMan.GetString("Minutes") & "  0 " & ResMan.GetString("Seconds"), String)
+                Me.lblCurrentSpeed.Text = "0 " & ResMan.GetString("KBS")
+                Me.lblAllTime.Text = "0 " & ResMan.GetString("Hours") & "  0 " & ResMan.GetString("Minutes") & "  0 " & ResMan.GetString("Seconds")
+                Me.lblCurrentTime.Text = "0 " & ResMan.GetString("Hours") & "  0 " & ResMan.GetString("Minutes") & "  0 " & ResMan.GetString("Seconds")
                 ' Bars are forced to Maximum so the panel reads full whatever progress was last
                 ' reported.
                 Me.pbAll.Value = pbAll.Maximum
