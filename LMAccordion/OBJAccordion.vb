@@ -197,7 +197,7 @@ Public Class OBJAccordion
         Dim fillcol2 As Color
         Dim r, g1, b, a, ialpha As Integer
         Dim f As Font = m_clf.CreateFont
-        Dim xoffset As Integer = 0
+        Dim yoffset As Integer = 0
         Dim gp As System.Drawing.Drawing2D.GraphicsPath
 
         gp = New System.Drawing.Drawing2D.GraphicsPath
@@ -224,37 +224,37 @@ Public Class OBJAccordion
         ' drawn selected, with the body frame under it, so the preview always shows the last
         ' section open.
         For i As Integer = 1 To m_numBellows - 1
-            AddRoundRect(gp, xi, yi + xoffset, wi - 2, nh + 2, round)
+            AddRoundRect(gp, xi, yi + yoffset, wi - 2, nh + 2, round)
             graf.DrawPath(pen, gp)
-            xoffset += nh + 1
+            yoffset += nh + 1
         Next
 
-        xoffset = 0
+        yoffset = 0
         gp.Reset()
         For i As Integer = 1 To m_numBellows - 1
-            AddRoundRect(gp, xi + 1, yi + xoffset + 1, wi - 3, nh, round)
+            AddRoundRect(gp, xi + 1, yi + yoffset + 1, wi - 3, nh, round)
             graf.FillPath(unselectBrush, gp)
-            xoffset += nh + 1
+            yoffset += nh + 1
         Next
 
         gp.Reset()
-        AddRoundRect(gp, xi, yi + xoffset, wi - 2, nh + 2, round)
+        AddRoundRect(gp, xi, yi + yoffset, wi - 2, nh + 2, round)
         graf.DrawPath(pen, gp)
 
         gp.Reset()
-        AddRoundRect(gp, xi + 1, yi + xoffset + 1, wi - 3, nh, round)
+        AddRoundRect(gp, xi + 1, yi + yoffset + 1, wi - 3, nh, round)
         graf.FillPath(selectBrush, gp)
-        xoffset += nh + 1
+        yoffset += nh + 1
 
         gp.Reset()
-        AddRoundRect(gp, xi, yi + xoffset, wi - 2, m_height + 2, round)
+        AddRoundRect(gp, xi, yi + yoffset, wi - 2, m_height + 2, round)
         graf.DrawPath(pen, gp)
 
         gp.Reset()
-        xoffset = CInt(nh / 4 + 1)
+        yoffset = CInt(nh / 4 + 1)
         For i As Integer = 0 To m_numBellows - 1
-            TextRenderer.DrawText(graf, CStr(m_titles(i)), f, New Point(25 + xi, xoffset + yi), m_clf.col)
-            xoffset += nh + 1
+            TextRenderer.DrawText(graf, CStr(m_titles(i)), f, New Point(25 + xi, yoffset + yi), m_clf.col)
+            yoffset += nh + 1
         Next
         gp.Dispose()
         f.Dispose()
@@ -265,7 +265,6 @@ Public Class OBJAccordion
 
     Public Function ExportDrawToFile(ByVal backtrans As Boolean, ByVal action As String, ByVal addon As String) As String
         Dim img As Bitmap
-        Dim suffix As String = ""
         Dim filename As String
         Dim alpha As Double
         Dim r As Integer, g1 As Integer, b As Integer
@@ -283,7 +282,7 @@ Public Class OBJAccordion
         ' is nh + 10, which is 37 px for m_tSize = 8.
         img = New Bitmap(m_width, nh + 10, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
 
-        filename = ExportCreateFilename(suffix & addon)
+        filename = ExportCreateFilename(addon)
 
         g = Graphics.FromImage(img)
         m_kernel.FindColorInPalette(action, alpha, r, g1, b, a, -1)
